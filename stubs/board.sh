@@ -15,4 +15,4 @@ n=0
 while [ -e /dev/ttyACM$n ]; do n=$((n + 1)); done
 echo "board on /dev/ttyACM$n" >&2
 exec 3< "${1:-/dev/stdin}"
-exec socat -U pty,raw,echo=0,link=/dev/ttyACM$n,wait-slave SYSTEM:'while read -r line <&3; do echo "$line"; sleep 1; done'
+exec socat -U pty,raw,echo=0,link=/dev/ttyACM$n,wait-slave SYSTEM:'while read -r line <&3; do echo "$line"; sleep 1; done',ignoreeof
